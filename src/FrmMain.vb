@@ -124,6 +124,7 @@ Public Class FrmMain
             Select Case MessageBox.Show(Me, "akuelle Liste gelöscht werden", PKtName, MessageBoxButtons.YesNo)
                 Case vbYes
                     ListView1.Items.Clear()
+                    ListView2.Items.Clear()
             End Select
         End If
         ToolStripStatusLabel1.Text = ListView1.Items.Count
@@ -484,6 +485,7 @@ Public Class FrmMain
         Me.Text = PKtName
         CommandLineParameter()
         HDDSerial = GetDriveSerialNumber("c:")
+        lblSerial.Text = HDDSerial
         ' The key is validated against a phrase that includes the serial of drive C:, so a key
         ' only validates on a drive with the same serial.
         secretPhase = "SECRET-PHASE-PLACEHOLDER-" + HDDSerial
@@ -540,9 +542,9 @@ Public Class FrmMain
         Dim Rest2 = Rest1 - (4 * RestPro)
         With ListView1.Columns
             .Add("ID", 0)
-            .Add("Name", Rest1 / 100 * 30)
-            .Add("Gruppe", Rest1 / 100 * 15)
-            .Add("Channel", Rest1 / 100 * 55)
+            .Add("Name", CInt(Rest1 / 100 * 30))
+            .Add("Gruppe", CInt(Rest1 / 100 * 15))
+            .Add("Channel", CInt(Rest1 / 100 * 55))
         End With
 
         Rest1 = ListView2.Width - 25
@@ -691,6 +693,23 @@ Public Class FrmMain
         CancelRunning = False
     End Sub
 
+    ''' <summary>
+    ''' Keeps an argument that names an existing .m3u file in LoadedFileName; FrmMain_Shown reads it.
+    ''' </summary>
+    Private Sub CommandLineParameter()
+        For Each Arg As String In My.Application.CommandLineArgs
+            If LCase(Path.GetExtension(Arg)) = ".m3u" AndAlso File_Exist(Arg) Then LoadedFileName = Arg
+        Next
+    End Sub
+
+    Private Sub FrmMain_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        If LoadedFileName = "" Then Exit Sub
+        Button1.Enabled = True
+        Read_File(LoadedFileName)
+        Button1.Enabled = False
+        CancelRunning = False
+    End Sub
+
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
         Open_File()
     End Sub
@@ -744,17 +763,18 @@ Public Class FrmMain
             End If
 
 
-            ' In trial mode the loop exits after writing index 100, which is 101 entries. After a
-            ' full run, i equals Items.Count, and that is the number shown below.
+            ' In trial mode the loop exits once 100 entries are written. Lines is the number
+            ' shown below.
+            Lines = Lines + 1
             If Trial = True Then
-                If i >= 100 Then Exit For
+                If Lines >= 100 Then Exit For
 
             End If
             ProgressBarValueExport()
         Next
         objWriter.Close()
         ToolStripProgressBar1.Value = ToolStripProgressBar1.Maximum
-        MsgBox("Fertig, " & i & " Sender exportiert in " & vbNewLine & MyFileName, +MsgBoxStyle.OkOnly, Application.ProductName)
+        MsgBox("Fertig, " & Lines & " Sender exportiert in " & vbNewLine & MyFileName, +MsgBoxStyle.OkOnly, Application.ProductName)
         ToolStripProgressBar1.Value = ToolStripProgressBar1.Minimum
     End Sub
 
