@@ -315,7 +315,7 @@ Public Class FrmMain
 
         a = Split(MyValue, ";")
 
-        For Each lvi In ListView1.Items
+        For Each lvi In New ArrayList(ListView1.Items)
             Dim s2 As String = lvi.SubItems(2).Text
 
             For i = 0 To UBound(a)
@@ -350,7 +350,7 @@ Public Class FrmMain
 
         a = Split(MyValue, ";")
 
-        For Each lvi In ListView1.Items
+        For Each lvi In New ArrayList(ListView1.Items)
             Dim s2 As String = lvi.SubItems(2).Text
             Dim Bool1 As Boolean = False
             For i = 0 To UBound(a)
