@@ -315,6 +315,7 @@ Public Class FrmMain
 
         a = Split(MyValue, ";")
 
+        ' A copy is walked: under Mono, removing from the list while walking it skips the next item.
         For Each lvi In New ArrayList(ListView1.Items)
             Dim s2 As String = lvi.SubItems(2).Text
 
@@ -350,6 +351,7 @@ Public Class FrmMain
 
         a = Split(MyValue, ";")
 
+        ' A copy is walked: under Mono, removing from the list while walking it skips the next item.
         For Each lvi In New ArrayList(ListView1.Items)
             Dim s2 As String = lvi.SubItems(2).Text
             Dim Bool1 As Boolean = False
