@@ -411,7 +411,12 @@ Public Class FrmMain
         Dim Bool As Boolean = False
         ListView2.SuspendLayout()
 
-        If ListView2.FindItemWithText(MyValue) Is Nothing Then
+        ' The whole name is compared, as RemoveItems and JumpTo compare it, so "Sport" is not
+        ' taken for "Sport HD".
+        For Each lvi1 As ListViewItem In ListView2.Items
+            If lvi1.SubItems(1).Text = MyValue Then Bool = True
+        Next
+        If Bool = False Then
             ' T becomes the hidden SID column and the group name goes in column 1. Gruppen counts
             ' the rows added.
             Dim lvi = ListView2.Items.Add(T)
@@ -786,7 +791,12 @@ Public Class FrmMain
         ImportRunning = True
         For Each lvi As ListViewItem In ListView2.SelectedItems
             s = lvi.SubItems(1).Text
-            ExportGroup(s)
+            ' A group name that gives no valid file name ends in the same error message.
+            Try
+                ExportGroup(s)
+            Catch ex As Exception
+                MsgBox("Es ist ein Fehler aufgetreten", +MsgBoxStyle.OkOnly, Application.ProductName)
+            End Try
         Next
         ImportRunning = False
     End Sub

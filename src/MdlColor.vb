@@ -54,11 +54,11 @@ Public Module MdlColor
         End If
 
         For Each bCtrl In Frm.Controls
-            ' The exclude list is searched with InStr for each control's name. A control is
-            ' skipped if its name appears anywhere in the list, so "Label1" is also skipped when
-            ' the list contains only "Label10".
+            ' A control is skipped only if its whole name stands in the exclude list, so "Label1"
+            ' is not skipped when the list holds only "Label10". A control without a name is never
+            ' skipped.
             If Len(MyExcludeControls) > 0 Then
-                If InStr(MyExcludeControls, bCtrl.Name) > 0 Then
+                If bCtrl.Name <> "" AndAlso System.Text.RegularExpressions.Regex.IsMatch(MyExcludeControls, "\b" & System.Text.RegularExpressions.Regex.Escape(bCtrl.Name) & "\b") Then
                     bSkip = True
                 Else
                     bSkip = False

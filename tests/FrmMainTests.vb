@@ -22,14 +22,16 @@ Public Class FrmMainTests
         IO.File.WriteAllLines(Name, {"#EXTM3U",
             "#EXTINF:-1 tvg-id=""a"" tvg-name=""ARD"" tvg-logo=""a.png"" group-title=""News"",ARD HD", "http://s/ard",
             "#EXTINF:-1 tvg-id=""z"" tvg-name=""ZDF"" tvg-logo=""z.png"" group-title=""News"",ZDF", "http://s/zdf",
-            "#EXTINF:-1 tvg-id=""x"" tvg-name=""Ohne"" tvg-logo=""x.png"",Ohne", "http://s/x"})
+            "#EXTINF:-1 tvg-id=""x"" tvg-name=""Ohne"" tvg-logo=""x.png"",Ohne", "http://s/x",
+            "#EXTINF:-1 tvg-id=""s"" tvg-name=""Sky"" tvg-logo=""s.png"" group-title=""Sport HD"",Sky", "http://s/sky",
+            "#EXTINF:-1 tvg-id=""t"" tvg-name=""Sport1"" tvg-logo=""t.png"" group-title=""Sport"",Sport1", "http://s/sport1"})
         Using f = ShowMain()
             Open(f, Name)
-            Assert.Equal({"ARD", "ZDF", "Ohne"}, Column(f.ListView1, 1))
-            Assert.Equal({"News", "News", ""}, Column(f.ListView1, 2))
-            Assert.Equal({"http://s/ard", "http://s/zdf", "http://s/x"}, Column(f.ListView1, 3))
+            Assert.Equal({"ARD", "ZDF", "Ohne", "Sky", "Sport1"}, Column(f.ListView1, 1))
+            Assert.Equal({"News", "News", "", "Sport HD", "Sport"}, Column(f.ListView1, 2))
+            Assert.Equal({"http://s/ard", "http://s/zdf", "http://s/x", "http://s/sky", "http://s/sport1"}, Column(f.ListView1, 3))
             Assert.Equal("#EXTINF:-1 tvg-id=""a"" tvg-name=""ARD"" tvg-logo=""a.png"" group-title=""News"",ARD HD;http://s/ard", f.ListView1.Items(0).Tag)
-            Assert.Equal({"News"}, Column(f.ListView2, 1))
+            Assert.Equal({"News", "Sport HD", "Sport"}, Column(f.ListView2, 1))
             Assert.Equal({"Senderliste eingelesen"}, Messages)
         End Using
     End Sub
@@ -103,7 +105,7 @@ Public Class FrmMainTests
         Dim Target As String = IO.Path.Combine(Documents, "Sport_HD.m3u")
         IO.File.Delete(Target)
         Using f = ShowMain()
-            Open(f, Playlist(120, "Sport HD", "News", "../../Fremd"))
+            Open(f, Playlist(120, "Sport HD", "News", "../../Fremd", "Film/Serien"))
             f.ListView2.Items(0).Selected = True
             Answer("OK")
             f.GruppeExportierenToolStripMenuItem.PerformClick()
@@ -120,6 +122,14 @@ Public Class FrmMainTests
             f.GruppeExportierenToolStripMenuItem.PerformClick()
             Assert.Equal({"Es ist ein Fehler aufgetreten"}, Messages)
             Assert.False(IO.File.Exists(IO.Path.Combine(Documents, "../../Fremd.m3u")))
+
+            ' No folder Film in Documents: the writer fails, and the editor is not left blocked.
+            f.ListView2.Items(2).Selected = False
+            f.ListView2.Items(3).Selected = True
+            Answer("OK")
+            f.GruppeExportierenToolStripMenuItem.PerformClick()
+            Assert.Equal({"Es ist ein Fehler aufgetreten"}, Messages)
+            Assert.False(f.ImportRunning)
         End Using
     End Sub
 
