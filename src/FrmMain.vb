@@ -24,9 +24,7 @@ Public Class FrmMain
         Dim PosTvgLogo As Long = 0
         Dim PosGroupTitle As Long = 0
         Dim s As String
-        Dim Lines As Long = 0
         Dim strCmdline As String = ""
-        Dim alGruppen As New ArrayList()
         Dim l As Long = 0
 
 
@@ -82,7 +80,6 @@ Public Class FrmMain
                 If Value2 <> "" Then
                     GroupAdd(Value2, Gruppen)
                 End If
-                Lines = Lines + 1
             End If
             If CancelRunning = True Then
                 Exit For
@@ -111,9 +108,7 @@ Public Class FrmMain
         Dim PosTvgLogo As Long = 0
         Dim PosGroupTitle As Long = 0
         Dim s As String
-        Dim Lines As Long = 0
         Dim strCmdline As String = ""
-        Dim alGruppen As New ArrayList()
 
         ' ImportRunning blocks the other commands and the form closing while DoEvents lets the
         ' user interact during the loop. It must be reset on every path out of here.
@@ -210,7 +205,6 @@ Public Class FrmMain
                     If Value2 <> "" Then
                         GroupAdd(Value2, Gruppen)
                     End If
-                    Lines = Lines + 1
                     If CancelRunning = True Then
                         Exit Do
                     End If
@@ -311,7 +305,6 @@ Public Class FrmMain
         Dim a() As String
 
 
-        Dim lines As Long = 0
 
         a = Split(MyValue, ";")
 
@@ -322,7 +315,6 @@ Public Class FrmMain
             For i = 0 To UBound(a)
                 If s2 = a(i) Then
                     lvi.Remove()
-                    lines += 1
                     Exit For
                 End If
             Next
@@ -347,7 +339,6 @@ Public Class FrmMain
         Dim lvi As ListViewItem
         Dim a() As String
 
-        Dim lines As Integer = 0
 
         a = Split(MyValue, ";")
 
@@ -364,7 +355,6 @@ Public Class FrmMain
             If Bool1 = False Then
                 lvi.Remove()
             End If
-            lines += 1
             If ListView1.Items.Count Mod 4 = 0 Then
                 ToolStripStatusLabel1.Text = ListView1.Items.Count
                 Application.DoEvents()
@@ -407,7 +397,6 @@ Public Class FrmMain
     End Sub
 
     Private Sub GroupAdd(ByVal MyValue As String, ByVal T As Integer)
-        Dim s As String
         Dim Bool As Boolean = False
         ListView2.SuspendLayout()
 
@@ -484,10 +473,7 @@ Public Class FrmMain
         Dim Rest1 As Integer = 0
         Dim RestPro As Integer = 0
 
-        Dim dp As String
-        Dim dps As String
 
-        dp = AddBackslash(Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles), "\"c) + PKtName
         PKtName = "M3U-Editor"
         Me.Text = PKtName
         CommandLineParameter()
@@ -545,8 +531,6 @@ Public Class FrmMain
         ListView1.Clear()
         ListView1.View = View.Details
         ListView1.FullRowSelect = True
-        RestPro = Rest1 / 5
-        Dim Rest2 = Rest1 - (4 * RestPro)
         With ListView1.Columns
             .Add("ID", 0)
             .Add("Name", CInt(Rest1 / 100 * 30))
@@ -726,8 +710,6 @@ Public Class FrmMain
     End Sub
 
     Public Sub Save_File()
-        Dim strDir As String
-        strDir = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
         If ImportRunning = True Then Exit Sub
         If ListView1.Items.Count = 0 Then
             Exit Sub
