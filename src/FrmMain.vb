@@ -19,7 +19,6 @@ Public Class FrmMain
         Dim Value2 As String = ""
         Dim Value3 As String = ""
 
-        Dim PosTvgId As Long = 0
         Dim PosTvgName As Long = 0
         Dim PosTvgLogo As Long = 0
         Dim PosGroupTitle As Long = 0
@@ -38,9 +37,6 @@ Public Class FrmMain
             Button1.Select()
             If InStr(linesm3u(l), "#EXTINF:") > 0 Then
                 s = Split(linesm3u(l), ",")(0)
-                If InStr(s, "tvg-id=") > 0 Then
-                    PosTvgId = InStr(s, "tvg-id=")
-                End If
                 If InStr(s, "tvg-name=") > 0 Then
                     PosTvgName = InStr(s, "tvg-name=")
                 End If
@@ -51,17 +47,8 @@ Public Class FrmMain
                     PosGroupTitle = InStr(s, "group-title=")
                 End If
 
-                If PosTvgName >= PosTvgId And PosTvgName > 0 And PosTvgId > 0 Then
-
-                    Replace(Trim$(Replace(Mid(s, PosTvgId, PosTvgName - PosTvgId), "tvg-id=", "")), Chr(34), "")
-                End If
-
                 If PosTvgLogo >= PosTvgName And PosTvgLogo > 0 And PosTvgName > 0 Then
                     Value1 = Replace(Trim$(Replace(Mid(s, PosTvgName, PosTvgLogo - PosTvgName), "tvg-name=", "")), Chr(34), "")
-                End If
-                If PosGroupTitle >= PosTvgLogo And PosGroupTitle > 0 And PosTvgLogo > 0 Then
-
-                    Replace(Trim$(Replace(Mid(s, PosTvgLogo, PosGroupTitle - PosTvgLogo), "tvg-logo=", "")), Chr(34), "")
                 End If
                 If PosGroupTitle > 0 Then
                     Value2 = Replace(Replace(Mid(s, PosGroupTitle, Len(s) - PosGroupTitle), "group-title=", ""), Chr(34), "")
@@ -103,7 +90,6 @@ Public Class FrmMain
         Dim Value2 As String = ""
         Dim Value3 As String = ""
 
-        Dim PosTvgId As Long = 0
         Dim PosTvgName As Long = 0
         Dim PosTvgLogo As Long = 0
         Dim PosGroupTitle As Long = 0
@@ -140,7 +126,6 @@ Public Class FrmMain
                 ' The positions are only assigned when a key is found, so they are cleared for
                 ' every line; otherwise a tag missing here would reuse its position from the line
                 ' before.
-                PosTvgId = 0
                 PosTvgName = 0
                 PosTvgLogo = 0
                 PosGroupTitle = 0
@@ -149,9 +134,6 @@ Public Class FrmMain
 
                 If InStr(strCmdline, "#EXTINF:") > 0 Then
                     s = Split(strCmdline, ",")(0)
-                    If InStr(s, "tvg-id=") > 0 Then
-                        PosTvgId = InStr(s, "tvg-id=")
-                    End If
                     If InStr(s, "tvg-name=") > 0 Then
                         PosTvgName = InStr(s, "tvg-name=")
                     End If
@@ -163,21 +145,12 @@ Public Class FrmMain
                     End If
 
 
-                    If PosTvgName >= PosTvgId And PosTvgName > 0 And PosTvgId > 0 Then
-
-                        Replace(Trim$(Replace(Mid(s, PosTvgId, PosTvgName - PosTvgId), "tvg-id=", "")), Chr(34), "")
-                    End If
-
                     If PosTvgLogo >= PosTvgName And PosTvgLogo > 0 And PosTvgName > 0 Then
                         ' The name is only filled when both tvg-name and tvg-logo are present and
                         ' tvg-name comes first. For ` tvg-name="ARD" tvg-logo=` the slice is
                         ' `tvg-name="ARD" `, which gives ARD once the key, spaces and quotes are
                         ' removed.
                         Value1 = Replace(Trim$(Replace(Mid(s, PosTvgName, PosTvgLogo - PosTvgName), "tvg-name=", "")), Chr(34), "")
-                    End If
-                    If PosGroupTitle >= PosTvgLogo And PosGroupTitle > 0 And PosTvgLogo > 0 Then
-
-                        Replace(Trim$(Replace(Mid(s, PosTvgLogo, PosGroupTitle - PosTvgLogo), "tvg-logo=", "")), Chr(34), "")
                     End If
                     If PosGroupTitle > 0 Then
                         ' The group is everything from group-title= to the end of the text before
