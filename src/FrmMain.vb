@@ -78,7 +78,7 @@ Public Class FrmMain
 
         ImportRunning = False
 
-        MsgBox("Senderliste eingelesen", + MsgBoxStyle.OkOnly, Application.ProductName)
+        MsgBox("Senderliste eingelesen", MsgBoxStyle.OkOnly, Application.ProductName)
     End Sub
 
     Private Sub Read_File(ByVal MyFileName As String)
@@ -190,7 +190,7 @@ Public Class FrmMain
         ToolStripProgressBar1.Value = ToolStripProgressBar1.Minimum
 
         ImportRunning = False
-        MsgBox("Senderliste eingelesen", + MsgBoxStyle.OkOnly, Application.ProductName)
+        MsgBox("Senderliste eingelesen", MsgBoxStyle.OkOnly, Application.ProductName)
 
 
     End Sub
@@ -207,7 +207,7 @@ Public Class FrmMain
         ' containing "..\". Spaces become underscores, so "Sport HD" is written to
         ' ...\Sport_HD.m3u.
         If Not IsInsideFolder(MyBaseDir, MyFileName) Then
-            MsgBox("Es ist ein Fehler aufgetreten", +MsgBoxStyle.OkOnly, Application.ProductName)
+            MsgBox("Es ist ein Fehler aufgetreten", MsgBoxStyle.OkOnly, Application.ProductName)
             Exit Sub
         End If
 
@@ -220,7 +220,7 @@ Public Class FrmMain
             Result = True
         End If
         If Result = False Then
-            MsgBox("Es ist ein Fehler aufgetreten", +MsgBoxStyle.OkOnly, Application.ProductName)
+            MsgBox("Es ist ein Fehler aufgetreten", MsgBoxStyle.OkOnly, Application.ProductName)
             Exit Sub
         End If
         ToolStripProgressBar1.Value = ToolStripProgressBar1.Minimum
@@ -249,7 +249,7 @@ Public Class FrmMain
         Next
         objWriter.Close()
         ToolStripProgressBar1.Value = ToolStripProgressBar1.Maximum
-        MsgBox("Fertig, " & Lines & " Sender exportiert in " & vbNewLine & MyFileName, +MsgBoxStyle.OkOnly, Application.ProductName)
+        MsgBox("Fertig, " & Lines & " Sender exportiert in " & vbNewLine & MyFileName, MsgBoxStyle.OkOnly, Application.ProductName)
         ToolStripProgressBar1.Value = ToolStripProgressBar1.Minimum
     End Sub
 
@@ -419,7 +419,7 @@ Public Class FrmMain
     Private Sub FrmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' The modifiers must be exactly Control, so Ctrl+Shift+F9 does nothing. The text comes
         ' from the hidden lblSerial label.
-        If e.KeyCode = Keys.F9 AndAlso CBool(e.Modifiers = Keys.Control) Then
+        If e.KeyCode = Keys.F9 AndAlso e.Modifiers = Keys.Control Then
             My.Computer.Clipboard.SetText(lblSerial.Text)
             e.Handled = True
 
@@ -495,8 +495,8 @@ Public Class FrmMain
         ' 0 means light and 1 means dark. A missing entry defaults to dark.
         ColorModus = Val(Get_InI("Settings", "ColorMode", "1"))
 
-        HellToolStripMenuItem.Checked = IIf(ColorModus = 0, True, False)
-        DunkelToolStripMenuItem.Checked = IIf(ColorModus = 1, True, False)
+        HellToolStripMenuItem.Checked = (ColorModus = 0)
+        DunkelToolStripMenuItem.Checked = (ColorModus = 1)
 
         SetMyFormColors(Me, "")
         ToolStripStatusLabel1.Text = "0"
@@ -708,7 +708,7 @@ Public Class FrmMain
             Result = True
         End If
         If Result = False Then
-            MsgBox("Es ist ein Fehler aufgetreten", +MsgBoxStyle.OkOnly, Application.ProductName)
+            MsgBox("Es ist ein Fehler aufgetreten", MsgBoxStyle.OkOnly, Application.ProductName)
             Exit Sub
         End If
         ToolStripProgressBar1.Value = ToolStripProgressBar1.Minimum
@@ -736,7 +736,7 @@ Public Class FrmMain
         Next
         objWriter.Close()
         ToolStripProgressBar1.Value = ToolStripProgressBar1.Maximum
-        MsgBox("Fertig, " & Lines & " Sender exportiert in " & vbNewLine & MyFileName, +MsgBoxStyle.OkOnly, Application.ProductName)
+        MsgBox("Fertig, " & Lines & " Sender exportiert in " & vbNewLine & MyFileName, MsgBoxStyle.OkOnly, Application.ProductName)
         ToolStripProgressBar1.Value = ToolStripProgressBar1.Minimum
     End Sub
 
@@ -750,7 +750,7 @@ Public Class FrmMain
             Try
                 ExportGroup(s)
             Catch ex As Exception
-                MsgBox("Es ist ein Fehler aufgetreten", +MsgBoxStyle.OkOnly, Application.ProductName)
+                MsgBox("Es ist ein Fehler aufgetreten", MsgBoxStyle.OkOnly, Application.ProductName)
             End Try
         Next
         ImportRunning = False
@@ -1023,8 +1023,8 @@ Public Class FrmMain
     Private Sub HellToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HellToolStripMenuItem.Click
         Application.DoEvents()
         ColorModus = 0
-        HellToolStripMenuItem.Checked = IIf(ColorModus = 0, True, False)
-        DunkelToolStripMenuItem.Checked = IIf(ColorModus = 1, True, False)
+        HellToolStripMenuItem.Checked = (ColorModus = 0)
+        DunkelToolStripMenuItem.Checked = (ColorModus = 1)
         Write_INI("Settings", "ColorMode", ColorModus)
         SetMyFormColors(Me, "")
     End Sub
@@ -1032,8 +1032,8 @@ Public Class FrmMain
     Private Sub DunkelToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DunkelToolStripMenuItem.Click
         Application.DoEvents()
         ColorModus = 1
-        HellToolStripMenuItem.Checked = IIf(ColorModus = 0, True, False)
-        DunkelToolStripMenuItem.Checked = IIf(ColorModus = 1, True, False)
+        HellToolStripMenuItem.Checked = (ColorModus = 0)
+        DunkelToolStripMenuItem.Checked = (ColorModus = 1)
         Write_INI("Settings", "ColorMode", ColorModus)
         SetMyFormColors(Me, "")
     End Sub
