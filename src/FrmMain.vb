@@ -15,9 +15,9 @@ Public Class FrmMain
 
 
     Private Sub Read_File2(ByVal MyFileName As String)
-        Dim Value1 As String = ""
-        Dim Value2 As String = ""
-        Dim Value3 As String = ""
+        Dim ChannelName As String = ""
+        Dim GroupName As String = ""
+        Dim StreamLine As String = ""
 
         Dim PosTvgName As Long = 0
         Dim PosTvgLogo As Long = 0
@@ -48,24 +48,24 @@ Public Class FrmMain
                 End If
 
                 If PosTvgLogo >= PosTvgName And PosTvgLogo > 0 And PosTvgName > 0 Then
-                    Value1 = Replace(Trim$(Replace(Mid(s, PosTvgName, PosTvgLogo - PosTvgName), "tvg-name=", "")), Chr(34), "")
+                    ChannelName = Replace(Trim$(Replace(Mid(s, PosTvgName, PosTvgLogo - PosTvgName), "tvg-name=", "")), Chr(34), "")
                 End If
                 If PosGroupTitle > 0 Then
-                    Value2 = Replace(Replace(Mid(s, PosGroupTitle, Len(s) - PosGroupTitle), "group-title=", ""), Chr(34), "")
+                    GroupName = Replace(Replace(Mid(s, PosGroupTitle, Len(s) - PosGroupTitle), "group-title=", ""), Chr(34), "")
                 End If
-                Value3 = linesm3u(l + 1)
+                StreamLine = linesm3u(l + 1)
 
                 ListView1.SuspendLayout()
                 Dim lvi = ListView1.Items.Add(Sender)
-                lvi.SubItems.Add(Value1)
-                lvi.SubItems.Add(Value2)
-                lvi.SubItems.Add(Value3)
-                lvi.Tag = strCmdline + ";" + Value3
+                lvi.SubItems.Add(ChannelName)
+                lvi.SubItems.Add(GroupName)
+                lvi.SubItems.Add(StreamLine)
+                lvi.Tag = strCmdline + ";" + StreamLine
                 Sender += 1
                 ProgressBarValue()
                 ListView1.ResumeLayout()
-                If Value2 <> "" Then
-                    GroupAdd(Value2, Gruppen)
+                If GroupName <> "" Then
+                    GroupAdd(GroupName, Gruppen)
                 End If
             End If
             If CancelRunning = True Then
@@ -86,9 +86,9 @@ Public Class FrmMain
         Dim objReader As New IO.StreamReader(MyFileName)
 
 
-        Dim Value1 As String = ""
-        Dim Value2 As String = ""
-        Dim Value3 As String = ""
+        Dim ChannelName As String = ""
+        Dim GroupName As String = ""
+        Dim StreamLine As String = ""
 
         Dim PosTvgName As Long = 0
         Dim PosTvgLogo As Long = 0
@@ -129,8 +129,8 @@ Public Class FrmMain
                 PosTvgName = 0
                 PosTvgLogo = 0
                 PosGroupTitle = 0
-                Value1 = ""
-                Value2 = ""
+                ChannelName = ""
+                GroupName = ""
 
                 If InStr(strCmdline, "#EXTINF:") > 0 Then
                     s = Split(strCmdline, ",")(0)
@@ -150,33 +150,33 @@ Public Class FrmMain
                         ' tvg-name comes first. For ` tvg-name="ARD" tvg-logo=` the slice is
                         ' `tvg-name="ARD" `, which gives ARD once the key, spaces and quotes are
                         ' removed.
-                        Value1 = Replace(Trim$(Replace(Mid(s, PosTvgName, PosTvgLogo - PosTvgName), "tvg-name=", "")), Chr(34), "")
+                        ChannelName = Replace(Trim$(Replace(Mid(s, PosTvgName, PosTvgLogo - PosTvgName), "tvg-name=", "")), Chr(34), "")
                     End If
                     If PosGroupTitle > 0 Then
                         ' The group is everything from group-title= to the end of the text before
                         ' the first comma, with the key and all quotes removed. For `
                         ' group-title="News"` this gives News. Without group-title the group stays
                         ' empty and no group row is added.
-                        Value2 = Replace(Replace(Mid(s, PosGroupTitle, Len(s) - PosGroupTitle), "group-title=", ""), Chr(34), "")
+                        GroupName = Replace(Replace(Mid(s, PosGroupTitle, Len(s) - PosGroupTitle), "group-title=", ""), Chr(34), "")
                     End If
                     ' The line after an #EXTINF line is taken as its stream line and is consumed
                     ' here, so it is never checked for #EXTINF itself.
-                    Value3 = objReader.ReadLine
+                    StreamLine = objReader.ReadLine
                     ListView1.SuspendLayout()
                     Dim lvi = ListView1.Items.Add(Sender)
-                    lvi.SubItems.Add(Value1)
-                    lvi.SubItems.Add(Value2)
-                    lvi.SubItems.Add(Value3)
+                    lvi.SubItems.Add(ChannelName)
+                    lvi.SubItems.Add(GroupName)
+                    lvi.SubItems.Add(StreamLine)
                     ' Tag holds the raw #EXTINF line and the line after it, joined by ";".
                     ' Save_File and ExportGroup rebuild the file from Tag alone, so the Name and
                     ' Gruppe columns are only for display and filtering.
-                    lvi.Tag = strCmdline + ";" + Value3
+                    lvi.Tag = strCmdline + ";" + StreamLine
                     Sender += 1
                     ProgressBarValue()
 
                     ListView1.ResumeLayout()
-                    If Value2 <> "" Then
-                        GroupAdd(Value2, Gruppen)
+                    If GroupName <> "" Then
+                        GroupAdd(GroupName, Gruppen)
                     End If
                     If CancelRunning = True Then
                         Exit Do
@@ -318,14 +318,14 @@ Public Class FrmMain
         ' A copy is walked: under Mono, removing from the list while walking it skips the next item.
         For Each lvi In New ArrayList(ListView1.Items)
             Dim s2 As String = lvi.SubItems(2).Text
-            Dim Bool1 As Boolean = False
+            Dim Found As Boolean = False
             For i = 0 To UBound(a)
                 If s2 = a(i) Then
-                    Bool1 = True
+                    Found = True
                     Exit For
                 End If
             Next
-            If Bool1 = False Then
+            If Found = False Then
                 lvi.Remove()
             End If
             If ListView1.Items.Count Mod 4 = 0 Then
@@ -369,19 +369,19 @@ Public Class FrmMain
 
     End Sub
 
-    Private Sub GroupAdd(ByVal MyValue As String, ByVal T As Integer)
-        Dim Bool As Boolean = False
+    Private Sub GroupAdd(ByVal MyValue As String, ByVal SID As Integer)
+        Dim Found As Boolean = False
         ListView2.SuspendLayout()
 
         ' The whole name is compared, as RemoveItems and JumpTo compare it, so "Sport" is not
         ' taken for "Sport HD".
         For Each lvi1 As ListViewItem In ListView2.Items
-            If lvi1.SubItems(1).Text = MyValue Then Bool = True
+            If lvi1.SubItems(1).Text = MyValue Then Found = True
         Next
-        If Bool = False Then
-            ' T becomes the hidden SID column and the group name goes in column 1. Gruppen counts
+        If Found = False Then
+            ' SID goes in the hidden column and the group name in column 1. Gruppen counts
             ' the rows added.
-            Dim lvi = ListView2.Items.Add(T)
+            Dim lvi = ListView2.Items.Add(SID)
             lvi.SubItems.Add(MyValue)
             Application.DoEvents()
             Gruppen = Gruppen + 1
@@ -390,7 +390,7 @@ Public Class FrmMain
     End Sub
 
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FrmMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
 
         ' Closing is refused without a prompt while an import or removal is running.
@@ -442,7 +442,7 @@ Public Class FrmMain
     End Sub
 
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Rest1 As Integer = 0
         Dim RestPro As Integer = 0
 
@@ -852,7 +852,7 @@ Public Class FrmMain
         T.Key = SerialNumber
         If T.IsValid Then
 
-            ' A key that validates is stored under ProductKey, which Form1_Load reads at the next
+            ' A key that validates is stored under ProductKey, which FrmMain_Load reads at the next
             ' start. Cancelling the InputBox returns "", which ends up in the invalid-key message.
             CreateRegistryString("ProductKey", SerialNumber)
             Trial = False

@@ -6,7 +6,7 @@ Public Module MdlColor
 
     ''' <summary>
     ''' A value of 0 selects the light scheme. Every other value selects the dark scheme everywhere
-    ''' except SetControlColors1, which recognises only 0 and 1.
+    ''' except SetControlColors, which recognises only 0 and 1.
     ''' </summary>
     Public ColorModus As Integer
 
@@ -179,7 +179,7 @@ Public Module MdlColor
     ''' independently of the current scheme. Unlike SetMyFormColors it handles GroupBox. A mode
     ''' other than 0 or 1 leaves the control unchanged.
     ''' </summary>
-    Public Sub SetControlColors1(cControl As Control, myColorMode As Integer)
+    Public Sub SetControlColors(cControl As Control, myColorMode As Integer)
 
         Select Case myColorMode
             Case 0 '**** Weiß

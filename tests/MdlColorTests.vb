@@ -8,12 +8,12 @@ Public Class MdlColorTests
     <Fact>
     Public Sub ControlColoursFollowTheModeAndFocus()
         Dim L As New Label
-        SetControlColors1(L, 1)
+        SetControlColors(L, 1)
         Assert.Equal(DarkControlsBackColor, L.BackColor)
-        SetControlColors1(L, 0)
+        SetControlColors(L, 0)
         Assert.Equal(LightControlsBackColor, L.BackColor)
         Assert.Equal(LightControlsForeColor, L.ForeColor)
-        SetControlColors1(L, 2)
+        SetControlColors(L, 2)
         Assert.Equal(LightControlsBackColor, L.BackColor)
 
         ColorModus = 1
