@@ -48,10 +48,10 @@ Public Class FrmMain
                 End If
 
                 If PosTvgLogo >= PosTvgName And PosTvgLogo > 0 And PosTvgName > 0 Then
-                    ChannelName = Replace(Trim$(Replace(Mid(s, PosTvgName, PosTvgLogo - PosTvgName), "tvg-name=", "")), Chr(34), "")
+                    ChannelName = Replace(Trim$(Replace(Mid(s, PosTvgName, PosTvgLogo - PosTvgName), "tvg-name=", "")), ControlChars.Quote, "")
                 End If
                 If PosGroupTitle > 0 Then
-                    GroupName = Replace(Replace(Mid(s, PosGroupTitle, Len(s) - PosGroupTitle), "group-title=", ""), Chr(34), "")
+                    GroupName = Replace(Replace(Mid(s, PosGroupTitle, Len(s) - PosGroupTitle), "group-title=", ""), ControlChars.Quote, "")
                 End If
                 StreamLine = linesm3u(l + 1)
 
@@ -103,7 +103,7 @@ Public Class FrmMain
         ' Gruppen still restart at 0.
         If ListView1.Items.Count > 0 Then
             Select Case MessageBox.Show(Me, "akuelle Liste gelöscht werden", PKtName, MessageBoxButtons.YesNo)
-                Case vbYes
+                Case DialogResult.Yes
                     ListView1.Items.Clear()
                     ListView2.Items.Clear()
             End Select
@@ -150,14 +150,14 @@ Public Class FrmMain
                         ' tvg-name comes first. For ` tvg-name="ARD" tvg-logo=` the slice is
                         ' `tvg-name="ARD" `, which gives ARD once the key, spaces and quotes are
                         ' removed.
-                        ChannelName = Replace(Trim$(Replace(Mid(s, PosTvgName, PosTvgLogo - PosTvgName), "tvg-name=", "")), Chr(34), "")
+                        ChannelName = Replace(Trim$(Replace(Mid(s, PosTvgName, PosTvgLogo - PosTvgName), "tvg-name=", "")), ControlChars.Quote, "")
                     End If
                     If PosGroupTitle > 0 Then
                         ' The group is everything from group-title= to the end of the text before
                         ' the first comma, with the key and all quotes removed. For `
                         ' group-title="News"` this gives News. Without group-title the group stays
                         ' empty and no group row is added.
-                        GroupName = Replace(Replace(Mid(s, PosGroupTitle, Len(s) - PosGroupTitle), "group-title=", ""), Chr(34), "")
+                        GroupName = Replace(Replace(Mid(s, PosGroupTitle, Len(s) - PosGroupTitle), "group-title=", ""), ControlChars.Quote, "")
                     End If
                     ' The line after an #EXTINF line is taken as its stream line and is consumed
                     ' here, so it is never checked for #EXTINF itself.
