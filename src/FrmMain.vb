@@ -278,7 +278,6 @@ Public Class FrmMain
         Dim a() As String
 
 
-
         a = Split(MyValue, ";")
 
         ' A copy is walked: under Mono, removing from the list while walking it skips the next item.
